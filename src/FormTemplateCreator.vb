@@ -82,7 +82,7 @@ Public Class FormTemplateCreator
             Dim model As New JsonData()
             model = JsonMapper.ToObject( json )
 
-            Dim url As String = "http://" + model("Download_url")
+            Dim url As String = "http://" + model("Download_url").ToString()
 
             Me.ProgressBar1.Minimum = 0
             Me.ProgressBar1.Value = 0

@@ -1,4 +1,5 @@
 Imports System.Collections.Specialized
+Imports System.Net
 
 
 ''' <summary>
@@ -59,4 +60,14 @@ Public Module WebRequestHelper
 		Return result
 	End Function
 	
+	Public Async Function GetRequestAsync(url As String) As Task(Of String)
+		Try
+			Dim client = New WebClient()
+			Dim result = Await client.DownloadStringTaskAsync(url)
+			Return result
+		Catch ex As Exception
+			Return ""
+		End Try
+	End Function
+
 End Module

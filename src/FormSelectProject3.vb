@@ -18,6 +18,24 @@ Public Class FormSelectProject3
     Private UNSELECTED_COLOR As Color
     Private MOUSEHOVER_COLOR As Color
 
+    Public Sub New(ByRef kern As LMHypKernelWrp10.CLMKernel)
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        m_kernel = kern
+        m_ResMan = New System.Resources.ResourceManager("LMWebCreatorKernelRes10.strings", Me.GetType.Assembly)
+        SELECTED_COLOR = Color.FromArgb(204, 228, 247)
+        UNSELECTED_COLOR = Color.White
+        MOUSEHOVER_COLOR = Color.FromArgb(229, 241, 251)
+        m_UCCreatePage.SetKernel(m_kernel)
+
+        ' As in LegacyGeneratorBeginClick: the stored folder ends with a backslash, and setting the
+        ' text fills in the default project name.
+        Dim rCurDir As String = ""
+        m_kernel.GetOpenFileInitialDirectory("Path_Projects", rCurDir)
+        TextBoxFolder.Text = Mid(rCurDir, 1, rCurDir.Length - 1)
+    End Sub
+
     Sub SetDefaultProjectName()
         Dim Retval As String
         Dim dirInf As DirectoryInfo
@@ -543,7 +561,7 @@ sameproj:
 
 #End Region
 
-    Private Sub FormSelectProject3_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FormSelectProject3_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
         m_UCCreatePage.UCDispose()
     End Sub
 

@@ -175,7 +175,7 @@ Public Class FormTemplateCreator
     End Sub
 
     Private Sub FormTemplateCreator_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        If Not TCBrowser Is Nothing Then
+        If Not TCBrowser Is Nothing AndAlso Not TCBrowser.Document Is Nothing Then
             'Kill scripts
             Dim e2 As HtmlElement = TCBrowser.Document.CreateElement("script")
             TCBrowser.Document.Body.AppendChild(e2)

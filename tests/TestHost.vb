@@ -1,0 +1,111 @@
+Imports System.Reflection
+
+''' <summary>
+''' The host's part in the tests: a stand-in kernel whose projects folder and registry base are
+''' new for each test, and a user who acts in modal dialogs, one step at a time.
+''' </summary>
+Public Class TestHost
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "lmtest-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Kernel As New LMHypKernelWrp10.CLMKernel() With {.RegKeyBase = "Software\LMHostStandIn\Test\" & Guid.NewGuid().ToString("N") & "\"}
+    ' The texts of the message boxes that the user answered, in order.
+    Public ReadOnly Messages As New List(Of String)
+
+    Public Sub New()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Kernel.RegKeyBase & "Environnement").Close()
+        Directory.CreateDirectory(ProjectsFolder)
+        Kernel.SetOpenFileInitialDirectory("Path_Projects", ProjectsFolder & "\")
+        Kernel.ApplicationData("StyleLibrary") = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "StyleLibrary")
+        Kernel.ApplicationData("ProjectDirectory") = "Projects"
+    End Sub
+
+    Public ReadOnly Property ProjectsFolder As String
+        Get
+            Return Path.Combine(Folder, "Projects")
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Kernel.RegKeyBase, False)
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the dialog modally and, once it is up, takes the steps in turn. A step is a Sub, or a
+    ''' Function that answers whether it is done, asked again until it answers True. A message box is answered
+    ''' before the next step; a dialog still open 20 s after the last step is closed.
+    ''' </summary>
+    Public Function Run(ByVal dialog As Form, ByVal ParamArray steps As [Delegate]()) As DialogResult
+        Dim nextStep As Integer = 0
+        Dim deadline As Integer = Environment.TickCount + 60000
+        Dim running As Boolean = True
+        ' Mono does not tick a timer again while its Tick runs a modal dialog: each tick is a new
+        ' one-shot timer, made before the step, so that the steps go on in that dialog.
+        Dim schedule As Action = Nothing
+        schedule =
+            Sub()
+                Dim timer As New Timer With {.Interval = 30}
+                AddHandler timer.Tick,
+                    Sub()
+                        timer.Dispose()
+                        If Not running Then Return
+                        schedule()
+                        TakeStep(steps, nextStep, deadline)
+                    End Sub
+                timer.Start()
+            End Sub
+        schedule()
+        Try
+            Return dialog.ShowDialog()
+        Finally
+            running = False
+        End Try
+    End Function
+
+    Private Sub TakeStep(ByVal steps As [Delegate](), ByRef nextStep As Integer, ByRef deadline As Integer)
+        Dim box As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        If box IsNot Nothing Then
+            If box.Visible Then
+                Messages.Add(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+                box.Close()
+            End If
+        ElseIf nextStep < steps.Length Then
+            Dim current As [Delegate] = steps(nextStep)
+            deadline = Environment.TickCount + 20000
+            Try
+                If current.Method.ReturnType IsNot GetType(Boolean) Then
+                    nextStep += 1
+                    current.DynamicInvoke()
+                ElseIf current.DynamicInvoke() Then
+                    nextStep += 1
+                End If
+            Catch ex As TargetInvocationException
+                Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            End Try
+        ElseIf Environment.TickCount > deadline Then
+            Application.OpenForms.Cast(Of Form).Last().Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The dialog of that type that is open on top.
+    ''' </summary>
+    Public Shared Function Top(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' A press of the mouse's left button on the control, as a click begins.
+    ''' </summary>
+    Public Shared Sub Press(ByVal target As Control)
+        Raise(target, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+    End Sub
+
+    ''' <summary>
+    ''' Raises an event of the control through its protected On... method.
+    ''' </summary>
+    Public Shared Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e})
+    End Sub
+End Class

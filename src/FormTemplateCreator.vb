@@ -95,7 +95,7 @@ Public Class FormTemplateCreator
             Me.progressPanel.Left = Me.Size.Width / 2 - Me.progressPanel.Size.Width / 2
             Me.progressPanel.Top = Me.Size.Height / 2 - Me.progressPanel.Size.Height / 2
 
-            wd.DownloadAndExtractAsync(url, dest, AddressOf Finish, AddressOf downloadUpdatedCallback, AddressOf downloadFinishedCallBack)
+            wd.DownloadAndExtractAsync(url, dest, AddressOf Extract, AddressOf downloadUpdatedCallback, AddressOf downloadFinishedCallBack)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -156,7 +156,6 @@ Public Class FormTemplateCreator
             Me.Label1.Text = m_ResMan.GetString("RES_DOWNLOAD_ERROR")
             System.Threading.Thread.Sleep(1000)
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
-            Call Finish
             Exit Sub
         Else
             System.IO.File.Delete(System.IO.Path.GetTempPath() + "\tmpdownload.zip")

@@ -103,6 +103,13 @@ Public Class TestHost
     End Sub
 
     ''' <summary>
+    ''' A key pressed in the dialog, which it takes as a dialog key (Enter, Escape).
+    ''' </summary>
+    Public Shared Sub Key(ByVal dialog As Form, ByVal keyData As Keys)
+        GetType(Form).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialog, New Object() {keyData})
+    End Sub
+
+    ''' <summary>
     ''' Raises an event of the control through its protected On... method.
     ''' </summary>
     Public Shared Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)

@@ -50,17 +50,15 @@ Namespace LMSnapPhantomJS
             Return m_instance
         End Function
 
-        ' Writes a blank w x h PNG, and raises SnapshotReady once this call has returned.
+        ' Writes a blank (white) w x h PNG, and raises SnapshotReady from another thread a little
+        ' after this call has returned.
         Public Sub TakeSnapshot(ByVal url As String, ByVal png As String, ByVal w As Integer, ByVal h As Integer, ByVal autoHeight As Boolean)
             Using bmp As New Bitmap(Math.Max(w, 1), Math.Max(h, 1)), file As IO.Stream = IO.File.Create(png)
+                Graphics.FromImage(bmp).Clear(Color.White)
                 bmp.Save(file, Imaging.ImageFormat.Png)
             End Using
-            Dim context = Threading.SynchronizationContext.Current
-            If context IsNot Nothing Then
-                context.Post(Sub(state) RaiseEvent SnapshotReady(png), Nothing)
-            Else
-                Threading.Tasks.Task.Delay(100).ContinueWith(Sub(t) RaiseEvent SnapshotReady(png))
-            End If
+            ' Like the renderer's own thread, once it has rendered.
+            Threading.Tasks.Task.Delay(200).ContinueWith(Sub(t) RaiseEvent SnapshotReady(png))
         End Sub
     End Class
 End Namespace

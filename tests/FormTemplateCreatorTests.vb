@@ -8,25 +8,29 @@ Public Class FormTemplateCreatorTests
     Private ReadOnly m_listener As New HttpListener()
     Private m_zip As Byte()
 
-    ' Serves m_zip at any path of 127.0.0.1:<port>, the address that the template creator's page
-    ' hands to Generate (without its scheme).
+    ' Serves m_zip (or Not Found without one) at any path of 127.0.0.1:<port>, the address that
+    ' the template creator's page hands to Generate (without its scheme).
     Private ReadOnly m_address As String = "127.0.0.1:" & WebRequestHelperTests.FreePort()
 
     Public Sub New()
         m_listener.Prefixes.Add("http://" & m_address & "/")
         m_listener.Start()
-        Threading.Tasks.Task.Run(
-            Sub()
-                While m_listener.IsListening
-                    Try
-                        Dim context = m_listener.GetContext()
-                        context.Response.ContentLength64 = m_zip.Length
-                        context.Response.OutputStream.Write(m_zip, 0, m_zip.Length)
-                        context.Response.Close()
-                    Catch ex As Exception
-                    End Try
-                End While
-            End Sub)
+        m_listener.BeginGetContext(AddressOf Serve, Nothing)
+    End Sub
+
+    Private Sub Serve(ByVal pending As IAsyncResult)
+        Try
+            Dim context = m_listener.EndGetContext(pending)
+            m_listener.BeginGetContext(AddressOf Serve, Nothing)
+            If m_zip Is Nothing Then
+                context.Response.StatusCode = 404
+            Else
+                context.Response.ContentLength64 = m_zip.Length
+                context.Response.OutputStream.Write(m_zip, 0, m_zip.Length)
+            End If
+            context.Response.Close()
+        Catch ex As Exception
+        End Try
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -76,7 +80,7 @@ Public Class FormTemplateCreatorTests
         Dim creator As New FormTemplateCreator With {.kern = m_host.Kernel, .dest = Path.Combine(m_host.ProjectsFolder, "Project1")}
 
         Dim result = m_host.Run(creator,
-            Sub() creator.Generate("{""Download_url"": ""127.0.0.1:" & WebRequestHelperTests.FreePort() & "/template.zip""}"),
+            Sub() creator.Generate("{""Download_url"": """ & m_address & "/template.zip""}"),
             Function() m_host.Messages.Count > 0,
             Sub() creator.Close())
 

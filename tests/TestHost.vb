@@ -11,12 +11,13 @@ Public Class TestHost
     Public ReadOnly Kernel As New LMHypKernelWrp10.CLMKernel() With {.RegKeyBase = "Software\LMHostStandIn\Test\" & Guid.NewGuid().ToString("N") & "\"}
     ' The texts of the message boxes that the user answered, in order.
     Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly m_dialogs As New List(Of Form)
 
     Public Sub New()
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Kernel.RegKeyBase & "Environnement").Close()
         Directory.CreateDirectory(ProjectsFolder)
         Kernel.SetOpenFileInitialDirectory("Path_Projects", ProjectsFolder & "\")
-        Kernel.ApplicationData("StyleLibrary") = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "StyleLibrary")
+        Kernel.ApplicationData("StyleLibrary") = Path.Combine(Path.GetDirectoryName(GetType(TestHost).Assembly.Location), "StyleLibrary")
         Kernel.ApplicationData("ProjectDirectory") = "Projects"
     End Sub
 
@@ -27,6 +28,13 @@ Public Class TestHost
     End Property
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Mono's engine-less browser is switched off when the last one is disposed, whichever
+        ' thread finalizes it: the dialogs of this test are done with before the next test.
+        For Each dialog As Form In m_dialogs
+            dialog.Dispose()
+        Next
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Kernel.RegKeyBase, False)
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
     End Sub
@@ -34,11 +42,12 @@ Public Class TestHost
     ''' <summary>
     ''' Shows the dialog modally and, once it is up, takes the steps in turn. A step is a Sub, or a
     ''' Function that answers whether it is done, asked again until it answers True. A message box is answered
-    ''' before the next step; a dialog still open 20 s after the last step is closed.
+    ''' before the next step; 20 s without a step done closes the dialog on top.
     ''' </summary>
     Public Function Run(ByVal dialog As Form, ByVal ParamArray steps As [Delegate]()) As DialogResult
+        m_dialogs.Add(dialog)
         Dim nextStep As Integer = 0
-        Dim deadline As Integer = Environment.TickCount + 60000
+        Dim deadline As Integer = Environment.TickCount + 20000
         Dim running As Boolean = True
         ' Mono does not tick a timer again while its Tick runs a modal dialog: each tick is a new
         ' one-shot timer, made before the step, so that the steps go on in that dialog.
@@ -56,10 +65,14 @@ Public Class TestHost
                 timer.Start()
             End Sub
         schedule()
+        ' As on the host program's UI thread, work posted back (downloads, callbacks) runs here.
+        Dim previous = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Try
             Return dialog.ShowDialog()
         Finally
             running = False
+            Threading.SynchronizationContext.SetSynchronizationContext(previous)
         End Try
     End Function
 
@@ -70,21 +83,23 @@ Public Class TestHost
                 Messages.Add(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
                 box.Close()
             End If
+        ElseIf Environment.TickCount > deadline Then
+            Application.OpenForms.Cast(Of Form).Last().Close()
         ElseIf nextStep < steps.Length Then
             Dim current As [Delegate] = steps(nextStep)
-            deadline = Environment.TickCount + 20000
             Try
                 If current.Method.ReturnType IsNot GetType(Boolean) Then
                     nextStep += 1
                     current.DynamicInvoke()
                 ElseIf current.DynamicInvoke() Then
                     nextStep += 1
+                Else
+                    Return
                 End If
             Catch ex As TargetInvocationException
                 Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
             End Try
-        ElseIf Environment.TickCount > deadline Then
-            Application.OpenForms.Cast(Of Form).Last().Close()
+            deadline = Environment.TickCount + 20000
         End If
     End Sub
 

@@ -25,28 +25,27 @@ Public Class WebServicesServer
         Url = "http://127.0.0.1:" & port
         m_listener.Prefixes.Add(Url & "/")
         m_listener.Start()
-        Dim loop_ As New Threading.Thread(AddressOf Listen) With {.IsBackground = True}
-        loop_.Start()
+        m_listener.BeginGetContext(AddressOf Listen, Nothing)
     End Sub
 
     Public Sub [Stop]()
         m_listener.Close()
     End Sub
 
-    Private Sub Listen()
-        While m_listener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = m_listener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Answer(context)
-            Catch ex As Exception
-                Reply(context, 500, "text/plain", ex.Message)
-            End Try
-        End While
+    ' Takes one request and waits for the next without holding a thread.
+    Private Sub Listen(ByVal pending As IAsyncResult)
+        Dim context As HttpListenerContext
+        Try
+            context = m_listener.EndGetContext(pending)
+            m_listener.BeginGetContext(AddressOf Listen, Nothing)
+        Catch ex As Exception
+            Return
+        End Try
+        Try
+            Answer(context)
+        Catch ex As Exception
+            Reply(context, 500, "text/plain", ex.Message)
+        End Try
     End Sub
 
     Private Sub Answer(ByVal context As HttpListenerContext)
@@ -56,7 +55,7 @@ Public Class WebServicesServer
         Dim form = If(request.HttpMethod = "POST", ReadForm(request), New Specialized.NameValueCollection())
         SyncLock m_passwords
             If request.HttpMethod = "GET" AndAlso parts.Length = 3 AndAlso route.StartsWith("api/services/") Then
-                Dim services = JsonConvert.DeserializeObject(Of List(Of Dictionary(Of String, String)))(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "services.json")))
+                Dim services = JsonConvert.DeserializeObject(Of List(Of Dictionary(Of String, String)))(IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(WebServicesServer).Assembly.Location), "services.json")))
                 For Each service In services
                     service("url") = Url & service("url").Replace("{lang}", parts(2))
                 Next

@@ -67,7 +67,7 @@ Public Class TestHost
         schedule()
         ' As on the host program's UI thread, work posted back (downloads, callbacks) runs here.
         Dim previous = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Threading.SynchronizationContext.SetSynchronizationContext(New DialogContext(dialog))
         Try
             Return dialog.ShowDialog()
         Finally
@@ -102,6 +102,29 @@ Public Class TestHost
             deadline = Environment.TickCount + 20000
         End If
     End Sub
+
+    ' Mono's WindowsFormsSynchronizationContext posts to the first thread that used it, and the
+    ' tests may run on several threads: this one posts to the thread that shows the dialog.
+    Private Class DialogContext
+        Inherits Threading.SynchronizationContext
+        Private ReadOnly m_dialog As Form
+
+        Public Sub New(ByVal dialog As Form)
+            m_dialog = dialog
+        End Sub
+
+        Public Overrides Sub Post(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            m_dialog.BeginInvoke(d, state)
+        End Sub
+
+        Public Overrides Sub Send(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            m_dialog.Invoke(d, state)
+        End Sub
+
+        Public Overrides Function CreateCopy() As Threading.SynchronizationContext
+            Return Me
+        End Function
+    End Class
 
     ''' <summary>
     ''' The dialog of that type that is open on top.

@@ -56,7 +56,7 @@ Public Partial Class WebServiceLoginForm
 		
 		Try
 			
-			Dim webUrl As String = webServicesManager.InjectLocale("https://webservices.example/api/account/authenticate")
+			Dim webUrl As String = webServicesManager.InjectLocale(WebServicesManager.m_authenticationUrl)
 			Dim resultWebService As String = WebRequestHelper.PostRequest(webUrl, postParameters)
 			Dim dicResult As Dictionary(Of String, String) = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(resultWebService)
 			If dicResult Is Nothing Then
@@ -100,7 +100,7 @@ Public Partial Class WebServiceLoginForm
 		' This assumes the label holds one link on entry. Each call removes it and adds one
 		' spanning the new text, so the count stays at one.
 		Me.LinkLabelReset.Links.Remove(LinkLabelReset.Links(0))
-		Me.LinkLabelReset.Text = webServicesManager.InjectLocale("https://webservices.example/resetting/request")
+		Me.LinkLabelReset.Text = webServicesManager.InjectLocale(WebServicesManager.m_resetPasswordURL)
 		' LinkData carries the URL that LinkLabelReset_LinkClicked opens.
 		Me.LinkLabelReset.Links.Add(0, LinkLabelReset.Text.Length, LinkLabelReset.Text)
 	End Sub

@@ -49,7 +49,7 @@ Public Partial Class WebServiceRegisterForm
 			Me.WebBrowser.TabIndex = 0
 			Me.Controls.Add(Me.WebBrowser)
 			
-			Dim webUrl As String = "https://webservices.example/register/webcreator"
+			Dim webUrl As String = WebServicesManager.m_webCreatorRegisterUrl
 			
 			' Both parameters are added only when a serial number is given. The activation key
 			' goes in even if it is empty.

@@ -4,15 +4,44 @@ Imports System.IO
 Imports System.Web
 
 Public Class WebServicesManager
-    Public Const m_webServicesHostname As String = "https://webservices.example"
-    Public Const m_webCreatorRegisterUrl As String = m_webServicesHostname & "/register/webcreator"
-    Public Const m_webServicesApiUrl As String = m_webServicesHostname & "/api"
-    Public Const m_authenticationUrl As String = m_webServicesApiUrl & "/account/authenticate"
-    Public Const m_registeredAccessTokenUrl As String = m_webServicesApiUrl & "/account/reg"
-    Public Const m_transferDemoAccountUrl As String = m_webServicesApiUrl & "/account/transfer"
+    ' The addresses all come from the one setting WebServicesHostname (My.Settings).
+    Public Shared ReadOnly Property m_webServicesHostname As String
+        Get
+            Return My.Settings.WebServicesHostname
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_webCreatorRegisterUrl As String
+        Get
+            Return m_webServicesHostname & "/register/webcreator"
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_webServicesApiUrl As String
+        Get
+            Return m_webServicesHostname & "/api"
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_authenticationUrl As String
+        Get
+            Return m_webServicesApiUrl & "/account/authenticate"
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_registeredAccessTokenUrl As String
+        Get
+            Return m_webServicesApiUrl & "/account/reg"
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_transferDemoAccountUrl As String
+        Get
+            Return m_webServicesApiUrl & "/account/transfer"
+        End Get
+    End Property
+    Public Shared ReadOnly Property m_resetPasswordURL As String
+        Get
+            Return m_webServicesHostname & "/resetting/request"
+        End Get
+    End Property
 
     ' Constants
-    Public Const m_resetPasswordURL As String = m_webServicesHostname & "/resetting/request"
     Protected Const m_accessTokenRegistryKey As String = "WebServicesAccessToken"
     Protected Const m_webserviceEmailRegistryKey As String = "WebServicesEmail"
     Protected Const m_encryptionKey As String = "ENCRYPTION_KEY_PLACEHOLDER"
@@ -214,6 +243,7 @@ Public Class WebServicesManager
                     Else
                         Dim dialog As New WebServiceLoginOrRegisterForm(Me)
                         Dim dr As DialogResult = dialog.ShowDialog()
+                        If dr = DialogResult.OK Then token = getAccessToken()
                     End If
                 Else
                     error_message = True

@@ -6,20 +6,34 @@ Public Class WebServicesTests
     Private ReadOnly m_host As New TestHost()
     Private ReadOnly m_server As New WebServicesServer(WebRequestHelperTests.FreePort())
     Private ReadOnly m_manager As WebServicesManager
+    Private ReadOnly m_storedValues As New Dictionary(Of String, Object)
+    Private Shared ReadOnly StoredValueNames As String() = {"WebServicesAccessToken", "WebServicesEmail"}
 
     Public Sub New()
         LMWebCreatorKernelRes10.My.MySettings.Default("WebServicesHostname") = m_server.Url
         m_manager = New WebServicesManager(m_host.Kernel)
-        ' The host's installer makes the manager's key; each test starts with no token and no email.
+        ' The host's installer makes the manager's key; each test starts with no token and no email,
+        ' and Dispose puts back what the user had stored there.
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryPath())
-            key.DeleteValue("WebServicesAccessToken", False)
-            key.DeleteValue("WebServicesEmail", False)
+            For Each name As String In StoredValueNames
+                m_storedValues(name) = key.GetValue(name)
+                key.DeleteValue(name, False)
+            Next
         End Using
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_server.Stop()
         m_host.Dispose()
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryPath())
+            For Each name As String In StoredValueNames
+                If m_storedValues(name) Is Nothing Then
+                    key.DeleteValue(name, False)
+                Else
+                    key.SetValue(name, m_storedValues(name))
+                End If
+            Next
+        End Using
     End Sub
 
     Private Function RegistryPath() As String

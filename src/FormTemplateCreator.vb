@@ -14,11 +14,13 @@ Public Class FormTemplateCreator
 
     Public model As String = ""
     Public kern as CLMKernel
+    ' A folder that was there when the form opened is not deleted when it closes.
+    Private m_destExisted As Boolean
 
     Dim m_ResMan As New Resources.ResourceManager("LMWebCreatorKernelRes10.strings", Me.GetType.Assembly)
 
     Public Shared Function GetTemplateCreatorURL(Optional GetDownloadPath as Boolean = False) as String
-        Dim url as String = "http://templatecreator.dalsatix.com/"
+        Dim url as String = My.Settings.TemplateCreatorURL
         if(GetDownloadPath) then
             url &= "upload/download/"
         End if
@@ -47,6 +49,7 @@ Public Class FormTemplateCreator
     End function
 
     Private Sub FormTemplateCreator_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        m_destExisted = System.IO.Directory.Exists(dest)
         TCBrowser.ObjectForScripting = Me
         TCBrowser.ScriptErrorsSuppressed = true
         TCBrowser.Navigate(GetPageLink())
@@ -83,6 +86,10 @@ Public Class FormTemplateCreator
             model = JsonMapper.ToObject( json )
 
             Dim url As String = "http://" + model("Download_url").ToString()
+            ' Only a template from the template creator's own download folder is fetched.
+            If Not url.StartsWith(GetTemplateCreatorURL(True)) Then
+                Throw New Exception(m_ResMan.GetString("RES_DOWNLOAD_NOT_ALLOWED") & url)
+            End If
 
             Me.ProgressBar1.Minimum = 0
             Me.ProgressBar1.Value = 0
@@ -174,7 +181,7 @@ Public Class FormTemplateCreator
     End Sub
 
     Private Sub FormTemplateCreator_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        If Not TCBrowser Is Nothing AndAlso Not TCBrowser.Document Is Nothing Then
+        If Not TCBrowser Is Nothing AndAlso Not TCBrowser.Document Is Nothing AndAlso Not TCBrowser.Document.Body Is Nothing Then
             'Kill scripts
             Dim e2 As HtmlElement = TCBrowser.Document.CreateElement("script")
             TCBrowser.Document.Body.AppendChild(e2)
@@ -183,7 +190,7 @@ Public Class FormTemplateCreator
         End If
         If (Me.DialogResult <> Windows.Forms.DialogResult.OK) Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-            If (System.IO.Directory.Exists(Me.dest)) Then
+            If (Not m_destExisted AndAlso System.IO.Directory.Exists(Me.dest)) Then
                 MsgBox(Me.DialogResult)
                 System.IO.Directory.Delete(Me.dest, True)
             End If

@@ -8,11 +8,13 @@ Public Class FormTemplateCreatorTests
     Private ReadOnly m_listener As New HttpListener()
     Private m_zip As Byte()
 
-    ' Serves m_zip (or Not Found without one) at any path of 127.0.0.1:<port>, the address that
-    ' the template creator's page hands to Generate (without its scheme).
+    ' Serves m_zip (or Not Found without one) at any path of 127.0.0.1:<port>, the template
+    ' creator's address here; its page hands Generate an address in its download folder (without
+    ' the scheme).
     Private ReadOnly m_address As String = "127.0.0.1:" & WebRequestHelperTests.FreePort()
 
     Public Sub New()
+        LMWebCreatorKernelRes10.My.MySettings.Default("TemplateCreatorURL") = "http://" & m_address & "/"
         m_listener.Prefixes.Add("http://" & m_address & "/")
         m_listener.Start()
         m_listener.BeginGetContext(AddressOf Serve, Nothing)
@@ -52,7 +54,7 @@ Public Class FormTemplateCreatorTests
     End Sub
 
     Private Function Generate(ByVal creator As FormTemplateCreator) As DialogResult
-        Return m_host.Run(creator, Sub() creator.Generate("{""Download_url"": """ & m_address & "/template.zip""}"))
+        Return m_host.Run(creator, Sub() creator.Generate("{""Download_url"": """ & m_address & "/upload/download/template.zip""}"))
     End Function
 
     <Fact>
@@ -80,12 +82,34 @@ Public Class FormTemplateCreatorTests
         Dim creator As New FormTemplateCreator With {.kern = m_host.Kernel, .dest = Path.Combine(m_host.ProjectsFolder, "Project1")}
 
         Dim result = m_host.Run(creator,
-            Sub() creator.Generate("{""Download_url"": """ & m_address & "/template.zip""}"),
+            Sub() creator.Generate("{""Download_url"": """ & m_address & "/upload/download/template.zip""}"),
             Function() m_host.Messages.Count > 0,
             Sub() creator.Close())
 
         Assert.Equal(DialogResult.Cancel, result)
         Assert.NotEmpty(m_host.Messages(0))
+    End Sub
+
+    <Fact>
+    Public Sub GenerateRefusesAnAddressOutsideTheDownloadFolder()
+        ServeZipOf("Site.lwc")
+        Dim creator As New FormTemplateCreator With {.kern = m_host.Kernel, .dest = Path.Combine(m_host.ProjectsFolder, "Project1")}
+
+        Dim result = m_host.Run(creator, Sub() creator.Generate("{""Download_url"": """ & m_address & "/template.zip""}"))
+
+        Assert.Equal(DialogResult.Cancel, result)
+        Assert.Equal("The template creator gave an address outside its download folder: http://" & m_address & "/template.zip", m_host.Messages.Single())
+        Assert.False(Directory.Exists(creator.dest))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingKeepsAFolderThatWasThereBefore()
+        Dim creator As New FormTemplateCreator With {.kern = m_host.Kernel, .dest = Path.Combine(m_host.ProjectsFolder, "Project1")}
+        Directory.CreateDirectory(creator.dest)
+        File.WriteAllText(Path.Combine(creator.dest, "notes.txt"), "mine")
+
+        Assert.Equal(DialogResult.Cancel, m_host.Run(creator, Sub() creator.Close()))
+        Assert.True(File.Exists(Path.Combine(creator.dest, "notes.txt")))
     End Sub
 
     <Fact>
@@ -107,7 +131,7 @@ Public Class FormTemplateCreatorTests
         Dim result = m_host.Run(window,
             Sub() window.ShowTemplateCreatorButton.PerformClick(),
             Function() TestHost.Top(Of FormTemplateCreator)() IsNot Nothing,
-            Sub() TestHost.Top(Of FormTemplateCreator)().Generate("{""Download_url"": """ & m_address & "/template.zip""}"))
+            Sub() TestHost.Top(Of FormTemplateCreator)().Generate("{""Download_url"": """ & m_address & "/upload/download/template.zip""}"))
 
         Dim folder As String = Path.Combine(m_host.ProjectsFolder & "\", "Project2")
         Assert.Equal(DialogResult.OK, result)

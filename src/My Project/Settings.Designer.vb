@@ -26,6 +26,15 @@ Namespace My
                 Return CType(Me("WebServicesHostname"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://templatecreator.dalsatix.com/")>
+        Public ReadOnly Property TemplateCreatorURL() As String
+            Get
+                Return CType(Me("TemplateCreatorURL"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

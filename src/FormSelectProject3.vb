@@ -189,8 +189,8 @@ sameproj:
             Return
         End If
 
-        ' The destination folder already exists at this point, so returning from the check below
-        ' leaves it on disk.
+        ' The destination folder already exists at this point, so the check below removes it
+        ' again before returning.
         destDir = New DirectoryInfo(srcPath)
         fInf = destDir.GetFiles("*.lwc")
         fInfLMC = destDir.GetFiles("*.lmc")
@@ -200,6 +200,7 @@ sameproj:
             MsgBox(m_ResMan.GetString("RES_TO_MUCH_PROJECT"), _
                                    MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
                                    m_ResMan.GetString("RES_ERROR"))
+            Directory.Delete(destPath)
             Return
         End If
 
@@ -274,15 +275,14 @@ sameproj:
             End If
         End While
 
-        ' With no LIB_FROM block in the source, one is appended. WriteLine adds a line break after
-        ' vbNewLine, so each entry here is followed by an empty line.
+        ' With no LIB_FROM block in the source, one is appended, written as the loop above writes it.
         If libFromFound = False Then
             fPRO = New FileInfo(ui.LibFilename)
-            prjWriter.WriteLine("LIB_FROM {" + vbNewLine)
-            prjWriter.WriteLine(fPRO.Name + vbNewLine)
-            prjWriter.WriteLine(ui.Description + vbNewLine)
-            prjWriter.WriteLine(ut.Theme + vbNewLine)
-            prjWriter.WriteLine("}" + vbNewLine)
+            prjWriter.Write("LIB_FROM {" + vbNewLine)
+            prjWriter.Write(fPRO.Name + vbNewLine)
+            prjWriter.Write(ui.Description + vbNewLine)
+            prjWriter.Write(ut.Theme + vbNewLine)
+            prjWriter.Write("}" + vbNewLine)
         End If
         prjReader.Close()
         prjWriter.Close()
@@ -353,10 +353,10 @@ sameproj:
     End Sub
 
     Private Sub LegacyGeneratorFinishClick()
-        ' FinishClick reports no result, so the V7 image copy runs even when it returned early. A
-        ' missing Images folder throws here and is not caught. CopyTo throws if a file of that
-        ' name is already there.
+        ' FinishClick sets OK only once it has made the project; otherwise no images are copied.
+        ' A missing Images folder throws here and is not caught.
         FinishClick()
+        If DialogResult <> Windows.Forms.DialogResult.OK Then Return
 
         If m_UCCreatePage.GetCurrentStyle.Description.StartsWith("V7") Then
             Dim fHTML As FileInfo

@@ -28,6 +28,20 @@ Public Class FormSelectProject3Tests
     End Sub
 
     <Fact>
+    Public Sub AStyleWithoutALibraryBlockGetsOneAppended()
+        Dim style As String = Path.Combine(m_host.Folder, "Library", "V7 Plain")
+        Directory.CreateDirectory(style)
+        File.Copy(Path.Combine(m_host.Kernel.ApplicationData("StyleLibrary"), "V7 Plain", "Blue.pal"), Path.Combine(style, "Blue.pal"))
+        File.WriteAllText(Path.Combine(style, "V7 Plain.lwc"), "GENERAL {" & vbCrLf & ".\start.pag" & vbCrLf & "}" & vbCrLf)
+        m_host.Kernel.ApplicationData("StyleLibrary") = Path.GetDirectoryName(style)
+        Dim wizard As New FormSelectProject3(m_host.Kernel)
+
+        Assert.Equal(DialogResult.OK, m_host.Run(wizard, Sub() TestHost.Press(wizard.panelEmptyPage)))
+        Assert.Equal(New String() {"GENERAL {", ".\index.pag", "}", "LIB_FROM {", "V7 Plain.pro", "V7 Plain", "Blue", "}"},
+                     File.ReadAllLines(Path.Combine(ProjectFolder("Project1"), "Project1.lwc")))
+    End Sub
+
+    <Fact>
     Public Sub TemplateGeneratorTakesTheProjectThatItMade()
         Dim wizard As New FormSelectProject3(m_host.Kernel)
 
@@ -46,7 +60,8 @@ Public Class FormSelectProject3Tests
     End Sub
 
     <Fact>
-    Public Sub LegacyTemplateGoesBackThenMakesTheProjectWithItsImages()
+    Public Sub LegacyTemplateGoesBackRefusesATakenNameThenMakesTheProjectWithItsImages()
+        Directory.CreateDirectory(ProjectFolder("Taken"))
         Dim wizard As New FormSelectProject3(m_host.Kernel)
         Dim chooserSize As Size
 
@@ -61,10 +76,17 @@ Public Class FormSelectProject3Tests
                 Assert.Equal(chooserSize, wizard.Size)
                 TestHost.Press(wizard.panelLegacyTemplate)
                 wizard.m_UCCreatePage.ListThemes.SelectedIndex = 1
+                wizard.TextProjectName.Text = "Taken"
+                TestHost.Press(wizard.buttonNext)
+            End Sub,
+            Sub()
+                wizard.TextProjectName.Text = "Project1"
                 TestHost.Press(wizard.buttonNext)
             End Sub)
 
         Assert.Equal(DialogResult.OK, result)
+        Assert.Equal(New String() {"A project of this name already exists in this folder."}, m_host.Messages)
+        Assert.Empty(Directory.GetFileSystemEntries(ProjectFolder("Taken")))
         Dim folder As String = ProjectFolder("Project1")
         Assert.Contains("Green", File.ReadAllLines(Path.Combine(folder, "Project1.lwc")))
         Assert.True(File.Exists(Path.Combine(folder, "Images", "background.png")))

@@ -56,6 +56,7 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
             MyBase.Destroy()
             m_isDestroyed = True
             m_doDraw = False
+            ZapBitmap()
             m_kernel = Nothing
         End SyncLock
     End Sub
@@ -71,8 +72,9 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
             If m_isDestroyed Or Not m_doDraw Then
                 Exit Sub
             End If
-            Using ps As IO.Stream = IO.File.OpenRead(m_draw_htmlfilename & ".png")
-                m_bitmap = System.Drawing.Image.FromStream(ps)
+            ' The picture read from the stream needs it for as long as it lives, so a copy is kept.
+            Using ps As IO.Stream = IO.File.OpenRead(m_draw_htmlfilename & ".png"), picture As System.Drawing.Image = System.Drawing.Image.FromStream(ps)
+                m_bitmap = New System.Drawing.Bitmap(picture)
                 ps.Close()
             End Using
             If AutoHeightCSS() Then

@@ -39,6 +39,7 @@ Public Class FormDYK_Eye
             key = Registry.CurrentUser.OpenSubKey(str, False)
 
             DontShowVal = key.GetValue("NePasAfficherInfoOeil")
+            key.Close()
 
             If DontShowVal = 0 Then
                 DontShow = False
@@ -63,6 +64,7 @@ Public Class FormDYK_Eye
             Else
                 key.SetValue("NePasAfficherInfoOeil", 0)
             End If
+            key.Close()
         End Set
     End Property
 

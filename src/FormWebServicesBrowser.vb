@@ -26,6 +26,7 @@ Public Class FormWebServicesBrowser
                               "Software\\Microsoft\\Internet Explorer\\Main\\FeatureControl\\" & feature,
                               RegistryKeyPermissionCheck.ReadWriteSubTree)
         key.SetValue(appName, value, RegistryValueKind.DWord)
+        key.Close()
     End Sub
 
     Private Sub SetBrowserEmulationMode()
@@ -56,6 +57,7 @@ Public Class FormWebServicesBrowser
                         mode = CType(versionCode * 1000, UInt32)
                     End If
                 End If
+                ieKey.Close()
             End If
         Catch generatedExceptionName As SecurityException
         Catch generatedExceptionName As UnauthorizedAccessException

@@ -85,6 +85,7 @@ Public Partial Class WebServiceLoginForm
 	
 	Private Sub LogoutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoutButton.Click
 		webServicesManager.RemoveAccessToken()
+		accessToken = webServicesManager.getAccessToken()
 		Me.UpdateControls()
 	End Sub
 	

@@ -22,6 +22,7 @@ Public Partial Class WebServiceLoginOrRegisterForm
 			Dim serviceLogin As New WebServiceLoginForm( Me.webServicesManager)
 			' Modal. Only an OK result closes this form with OK; otherwise it stays open.
 			Dim resultLogin As DialogResult = serviceLogin.ShowDialog()
+			serviceLogin.Dispose()
 			If resultLogin = Windows.Forms.DialogResult.OK Then
 				Me.DialogResult = DialogResult.OK
 				Me.Close()
@@ -32,6 +33,7 @@ Public Partial Class WebServiceLoginOrRegisterForm
 			' Empty serial number and key mean the registration URL gets no such parameters.
 			Dim register As Object = New WebServiceRegisterForm(Me.webServicesManager, "", "" )
 			Dim resultRegister As DialogResult = register.ShowDialog()
+			register.Dispose()
 			' This closes whatever the result. A modal form closed without a set DialogResult
 			' reports Cancel.
 			Me.Close()

@@ -148,13 +148,15 @@ Public Class WebServicesManager
     End Sub
 
     Public Function SetAccessToken(ByVal accessToken As String) As String
-        Dim m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-        m_regkey.SetValue(m_accessTokenRegistryKey, m_crypto.Encrypt(accessToken, m_encryptionKey))
+        Using m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+            m_regkey.SetValue(m_accessTokenRegistryKey, m_crypto.Encrypt(accessToken, m_encryptionKey))
+        End Using
     End Function
 
     Public Function SetWebserviceEmail(ByVal email As String) As String
-        Dim m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-        m_regkey.SetValue(m_webserviceEmailRegistryKey, m_crypto.Encrypt(email, m_encryptionKey))
+        Using m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+            m_regkey.SetValue(m_webserviceEmailRegistryKey, m_crypto.Encrypt(email, m_encryptionKey))
+        End Using
     End Function
 
     Public Function TransferDemoAccount() As String
@@ -220,9 +222,11 @@ Public Class WebServicesManager
                             If loginDialog.ShowDialog() = DialogResult.OK Then
                                 token = loginDialog.GetAccessToken()
                             End If
+                            loginDialog.Dispose()
                         Else
                             Dim registerDialog As New WebServiceRegisterForm(Me, sSerialNumber, sActivationKey)
                             Dim dr As DialogResult = registerDialog.ShowDialog()
+                            registerDialog.Dispose()
 
                             json = WebRequestHelper.GetRequest(url)
                             data = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(json)
@@ -238,11 +242,13 @@ Public Class WebServicesManager
                                 If loginDialog.ShowDialog() = DialogResult.OK Then
                                     token = loginDialog.GetAccessToken()
                                 End If
+                                loginDialog.Dispose()
                             End If
                         End If
                     Else
                         Dim dialog As New WebServiceLoginOrRegisterForm(Me)
                         Dim dr As DialogResult = dialog.ShowDialog()
+                        dialog.Dispose()
                         If dr = DialogResult.OK Then token = getAccessToken()
                     End If
                 Else
@@ -260,12 +266,13 @@ Public Class WebServicesManager
         Dim token As String = ""
         Try
             If Not m_kernel Is Nothing Then
-                Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-                Try
-                    token = m_crypto.Decrypt(key.GetValue(m_webserviceEmailRegistryKey), m_encryptionKey)
-                Catch
-                    ' Invalid email, keep going as if ""
-                End Try
+                Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+                    Try
+                        token = m_crypto.Decrypt(key.GetValue(m_webserviceEmailRegistryKey), m_encryptionKey)
+                    Catch
+                        ' Invalid email, keep going as if ""
+                    End Try
+                End Using
             End If
         Catch ex As Exception
             ' No reg entry, registration is probably required
@@ -277,12 +284,13 @@ Public Class WebServicesManager
         Dim token As String = ""
         Try
             If Not m_kernel Is Nothing Then
-                Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-                Try
-                    token = m_crypto.Decrypt(key.GetValue(m_accessTokenRegistryKey), m_encryptionKey)
-                Catch
-                    ' Invalid access token, keep going as if ""
-                End Try
+                Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+                    Try
+                        token = m_crypto.Decrypt(key.GetValue(m_accessTokenRegistryKey), m_encryptionKey)
+                    Catch
+                        ' Invalid access token, keep going as if ""
+                    End Try
+                End Using
             End If
         Catch ex As Exception
             ' No reg entry, registration is probably required

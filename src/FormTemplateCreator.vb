@@ -82,8 +82,7 @@ Public Class FormTemplateCreator
         try
             Dim wd As WebDownloader = New WebDownloader()
 
-            Dim model As New JsonData()
-            model = JsonMapper.ToObject( json )
+            Dim model As JsonData = JsonMapper.ToObject( json )
 
             Dim url As String = "http://" + model("Download_url").ToString()
             ' Only a template from the template creator's own download folder is fetched.

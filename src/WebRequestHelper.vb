@@ -43,19 +43,19 @@ Public Module WebRequestHelper
 	''' </summary>
 	Public Function PostRequest(ByVal url As String, ByVal parameters As Dictionary(Of String, Object)) As String
 		Dim result As String = ""
-		Dim params As Object = New NameValueCollection()
+		Dim params As New NameValueCollection()
 
 		For Each item As KeyValuePair(Of String, Object) In parameters
 			Dim valueString As String = Nothing
 			If item.Value IsNot Nothing Then
 				valueString = item.Value.ToString()
 			End If
-			params.Add(item.Key.ToString(), valueString)
+			params.Add(item.Key, valueString)
 		Next
 
-		Using wbClient As Object = New System.Net.WebClient()
-			Dim response As Object = wbClient.UploadValues(url, "POST", params)
-			result = System.Text.Encoding.UTF8.GetString(CType(response, Byte()))
+		Using wbClient As New System.Net.WebClient()
+			Dim response As Byte() = wbClient.UploadValues(url, "POST", params)
+			result = System.Text.Encoding.UTF8.GetString(response)
 		End Using
 		Return result
 	End Function

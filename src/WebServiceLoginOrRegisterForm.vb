@@ -31,8 +31,8 @@ Public Partial Class WebServiceLoginOrRegisterForm
 		
 		Private Sub RegisterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterButton.Click
 			' Empty serial number and key mean the registration URL gets no such parameters.
-			Dim register As Object = New WebServiceRegisterForm(Me.webServicesManager, "", "" )
-			Dim resultRegister As DialogResult = register.ShowDialog()
+			Dim register As New WebServiceRegisterForm(Me.webServicesManager, "", "" )
+			register.ShowDialog()
 			register.Dispose()
 			' This closes whatever the result. A modal form closed without a set DialogResult
 			' reports Cancel.

@@ -47,7 +47,7 @@ Public Partial Class WebServiceLoginForm
 		Me.UpdateControls()
 	End Sub
 	
-	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoginButton.Click
+	Private Sub LoginButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoginButton.Click
 		feedbackLabel.Text = ""
 		
 		Dim postParameters As New Dictionary(Of String, Object)

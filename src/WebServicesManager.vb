@@ -76,7 +76,7 @@ Public Class WebServicesManager
         Return page.WebResLang
     End Function
 
-    Private Function UpdateServiceJson()
+    Private Sub UpdateServiceJson()
         Try
             Dim endPoint = m_webServicesApiUrl & "/services/" & GetAppliactionLanguage()
             Dim json = WebRequestHelper.GetRequest(endPoint)
@@ -84,11 +84,11 @@ Public Class WebServicesManager
         Catch
 
         End Try
-    End Function
+    End Sub
 
     Public Function GetService(ByVal serviceName As String) As ServiceJson
 
-        Dim json As ServiceJson
+        Dim service As ServiceJson
 
         If IsNothing(m_servicesCache) Then
             SyncLock m_syncLock
@@ -99,10 +99,10 @@ Public Class WebServicesManager
         End If
 
         If Not IsNothing(m_servicesCache) Then
-            json = (From s In m_servicesCache Where s.name = serviceName).FirstOrDefault
+            service = (From s In m_servicesCache Where s.name = serviceName).FirstOrDefault
         End If
 
-        Return json
+        Return service
 
     End Function
 
@@ -148,14 +148,14 @@ Public Class WebServicesManager
     End Sub
 
     Public Function SetAccessToken(ByVal accessToken As String) As String
-        Using m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-            m_regkey.SetValue(m_accessTokenRegistryKey, m_crypto.Encrypt(accessToken, m_encryptionKey))
+        Using regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+            regkey.SetValue(m_accessTokenRegistryKey, m_crypto.Encrypt(accessToken, m_encryptionKey))
         End Using
     End Function
 
     Public Function SetWebserviceEmail(ByVal email As String) As String
-        Using m_regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
-            m_regkey.SetValue(m_webserviceEmailRegistryKey, m_crypto.Encrypt(email, m_encryptionKey))
+        Using regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
+            regkey.SetValue(m_webserviceEmailRegistryKey, m_crypto.Encrypt(email, m_encryptionKey))
         End Using
     End Function
 
@@ -194,7 +194,6 @@ Public Class WebServicesManager
 
     Public Function CheckAccessToken() As String
         Dim token As String = ""
-        Dim error_message As Boolean = False
         Try
             If Not m_kernel Is Nothing Then
                 Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
@@ -225,7 +224,7 @@ Public Class WebServicesManager
                             loginDialog.Dispose()
                         Else
                             Dim registerDialog As New WebServiceRegisterForm(Me, sSerialNumber, sActivationKey)
-                            Dim dr As DialogResult = registerDialog.ShowDialog()
+                            registerDialog.ShowDialog()
                             registerDialog.Dispose()
 
                             json = WebRequestHelper.GetRequest(url)
@@ -251,24 +250,21 @@ Public Class WebServicesManager
                         dialog.Dispose()
                         If dr = DialogResult.OK Then token = getAccessToken()
                     End If
-                Else
-                    error_message = True
                 End If
             End If
         Catch ex As Exception
             ' No reg entry, registration is probably required
-            error_message = True
         End Try
         Return token
     End Function
 
     Public Function getEmail() As String
-        Dim token As String = ""
+        Dim email As String = ""
         Try
             If Not m_kernel Is Nothing Then
                 Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(GetRegisteryPath, True)
                     Try
-                        token = m_crypto.Decrypt(key.GetValue(m_webserviceEmailRegistryKey), m_encryptionKey)
+                        email = m_crypto.Decrypt(key.GetValue(m_webserviceEmailRegistryKey), m_encryptionKey)
                     Catch
                         ' Invalid email, keep going as if ""
                     End Try
@@ -277,7 +273,7 @@ Public Class WebServicesManager
         Catch ex As Exception
             ' No reg entry, registration is probably required
         End Try
-        Return token
+        Return email
     End Function
 
     Public Function getAccessToken() As String

@@ -19,11 +19,11 @@ Public Class FormWebServicesBrowser
 
     End Sub
 
-    Const InternetExplorerRootKey As String = "Software\\Microsoft\\Internet Explorer"
+    Const InternetExplorerRootKey As String = "Software\Microsoft\Internet Explorer"
 
     Private Sub SetBrowserFeatureControlKey(ByVal feature As String, ByVal appName As String, ByVal value As UInt32)
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(
-                              "Software\\Microsoft\\Internet Explorer\\Main\\FeatureControl\\" & feature,
+                              "Software\Microsoft\Internet Explorer\Main\FeatureControl\" & feature,
                               RegistryKeyPermissionCheck.ReadWriteSubTree)
         key.SetValue(appName, value, RegistryValueKind.DWord)
         key.Close()
@@ -42,16 +42,14 @@ Public Class FormWebServicesBrowser
                 ' svcVersion is used when present; Version is read only if it is absent.
                 Dim version As String = CStr(If(ieKey.GetValue("svcVersion", Nothing) IsNot Nothing, ieKey.GetValue("svcVersion", Nothing), ieKey.GetValue("Version", Nothing)))
                 If Not version Is Nothing Then
-                    Dim major As Integer
-                    Dim versionString As String
+                    Dim dotIndex As Integer
                     Dim versionCode As Integer = 0
-                    versionString = version.ToString()
-                    major = versionString.IndexOf(".")
-                    If major > -1 Then
+                    dotIndex = version.IndexOf(".")
+                    If dotIndex > -1 Then
                         ' Only the part before the first dot is parsed, so "11.0.9600" gives 11
                         ' and mode 11000; with no dot or a non-numeric part the default 9000
                         ' stays.
-                        Integer.TryParse(versionString.Substring(0, major), versionCode)
+                        Integer.TryParse(version.Substring(0, dotIndex), versionCode)
                     End If
                     If versionCode > 0 Then
                         mode = CType(versionCode * 1000, UInt32)
@@ -59,8 +57,8 @@ Public Class FormWebServicesBrowser
                 End If
                 ieKey.Close()
             End If
-        Catch generatedExceptionName As SecurityException
-        Catch generatedExceptionName As UnauthorizedAccessException
+        Catch ex As SecurityException
+        Catch ex As UnauthorizedAccessException
         End Try
 
         ' This is written even when the version lookup failed, keyed by executable file name only.

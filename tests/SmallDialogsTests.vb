@@ -101,7 +101,7 @@ Public Class SmallDialogsTests
         Assert.Equal(DialogResult.Cancel, m_host.Run(browser, Sub() browser.Close()))
 
         Dim program As String = Path.GetFileName(Process.GetCurrentProcess().MainModule.FileName)
-        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Internet Explorer\\Main\\FeatureControl\\FEATURE_BROWSER_EMULATION")
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION")
             Assert.Equal(9000, key.GetValue(program))
         End Using
     End Sub

@@ -43,7 +43,6 @@ Public Class FormSelectProject3
         Dim index As Integer = 1
         Dim ProjectIndex As Integer
         Dim Projectname As String
-        Dim ErrMessage As String
 
         ' If the folder cannot be created, falls back to the ProjectDirectory value under the
         ' user's Documents folder.
@@ -70,8 +69,7 @@ Public Class FormSelectProject3
         Try
             subDir = dirInf.GetDirectories
         Catch ex As Exception
-            ErrMessage = ex.Message
-            MsgBox(ErrMessage)
+            MsgBox(ex.Message)
             Return
         End Try
 
@@ -191,9 +189,9 @@ sameproj:
 
         ' The destination folder already exists at this point, so the check below removes it
         ' again before returning.
-        destDir = New DirectoryInfo(srcPath)
-        fInf = destDir.GetFiles("*.lwc")
-        fInfLMC = destDir.GetFiles("*.lmc")
+        srcDir = New DirectoryInfo(srcPath)
+        fInf = srcDir.GetFiles("*.lwc")
+        fInfLMC = srcDir.GetFiles("*.lmc")
 
         ' The style's folder may hold at most one .lwc and at most one .lmc file.
         If fInf.Length > 1 Or fInfLMC.Length > 1 Then
@@ -213,10 +211,10 @@ sameproj:
         m_UCCreatePage.SavePaletteToPage(PageName)
         libFilename = ui.Filename
 
-        srcDir = New DirectoryInfo(destPath)
+        destDir = New DirectoryInfo(destPath)
         ' The project file takes the folder's name. C:\Sites and Demo give C:\Sites\Demo\Demo.lwc,
         ' or Demo.lmc for the jQuery Mobile version.
-        newProject = destPath + srcDir.Name
+        newProject = destPath + destDir.Name
         If m_kernel.isjQueryMobileVersion Then
             newProject += ".lmc"
         Else
@@ -338,7 +336,7 @@ sameproj:
         If m_blnInitDone Then Return
 
         Dim rCurDir As String
-        Dim i As Object
+        Dim i As Integer
 
         m_kernel.GetOpenFileInitialDirectory("Path_Projects", rCurDir)
         ' Drops the last character, which is the trailing backslash stored by BrowseButton_Click.
@@ -370,7 +368,7 @@ sameproj:
             End If
             imageFiles = srcDir.GetFiles()
             Dim destPath As String
-            destPath = Path.Combine(Directory.CreateDirectory(TextBoxFolder.Text + "\" + TextProjectName.Text + "\Images").FullName)
+            destPath = Directory.CreateDirectory(TextBoxFolder.Text + "\" + TextProjectName.Text + "\Images").FullName
             For Each imageFile As FileInfo In imageFiles
                 imageFile.CopyTo(destPath + "\" + imageFile.Name, False)
             Next
@@ -380,7 +378,7 @@ sameproj:
 
     Private Sub BrowseButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonBrowse.Click
         Dim actpath As String
-        Dim pos As Object
+        Dim pos As Integer
 
         FolderBrowserDialog1.SelectedPath = TextBoxFolder.Text
         FolderBrowserDialog1.ShowDialog(Me)

@@ -85,11 +85,11 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
             m_bitmapBeingCreated = False
             ' Drawing is switched off while the kernel reacts to the change, so a redraw it
             ' triggers exits early instead of starting another snapshot.
-            Dim doCCVar As Boolean = m_doDraw
+            Dim oldDoDraw As Boolean = m_doDraw
             m_doDraw = False
             m_kernel.ReflectPropertyChange(ObjectName)
             m_kernel.ReflectSizeChange(ObjectName)
-            m_doDraw = doCCVar
+            m_doDraw = oldDoDraw
         End SyncLock
     End Sub
 
@@ -126,8 +126,8 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
         strBody &= "<style type=""text/css""> " & vbCrLf
         ' A transparent body leaves only the element visible in the snapshot.
         strBody &= "body { background-color: transparent !important; background-image: none !important; }"
-        Dim scc As String = BuildCSSString()
-        strBody &= scc & vbCrLf
+        Dim strCSS As String = BuildCSSString()
+        strBody &= strCSS & vbCrLf
         strBody &= "#" & ObjectName & "{width: " & m_objectwrp.w.ToString & "px; "
         ' In auto-height mode no height rule is written, so the content sets the height.
         If Not AutoHeightCSS() Then
@@ -153,7 +153,7 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
         End If
 
         IO.File.WriteAllText(m_draw_htmlfilename, strBody)
-        Dim theilr As String = "file:///" & HttpUtility.UrlPathEncode(m_draw_htmlfilename.Replace("\", "/"))
+        Dim fileUrl As String = "file:///" & HttpUtility.UrlPathEncode(m_draw_htmlfilename.Replace("\", "/"))
         If Not (m_LMSnapPhantomJS Is Nothing) Then
             Dim mh As Integer = m_objectwrp.h
             ' With auto height the browser gets a height of 1 and the page grows to its content;
@@ -161,7 +161,7 @@ Public Class CLMManageObjectSnap : Inherits KernelManageObject.CLMManageObject
             If AutoHeightCSS() Then
                 mh = 1
             End If
-            m_LMSnapPhantomJS.TakeSnapshot(theilr, m_draw_htmlfilename & ".png", m_objectwrp.w, mh, AutoHeightCSS)
+            m_LMSnapPhantomJS.TakeSnapshot(fileUrl, m_draw_htmlfilename & ".png", m_objectwrp.w, mh, AutoHeightCSS)
             AddHandler m_LMSnapPhantomJS.SnapshotReady, AddressOf SnapshotReady
         End If
     End Sub
